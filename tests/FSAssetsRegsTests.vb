@@ -125,11 +125,11 @@ Public Class FSAssetsRegsTests
         form = New FSASSETSREGS.FSAssetsRegs
         Dim active As New List(Of String)
         Dim steps As New Queue(Of Action)({
-            Sub() Picker("datefm").Focus(), Sub() SendKeys.Send("{ENTER}"), Sub() active.Add(form.ActiveControl.Name),
-            Sub() Branches.Focus(), Sub() SendKeys.Send("{ENTER}"), Sub() active.Add(form.ActiveControl.Name),
+            Sub() Picker("datefm").Focus(), Sub() SendKeys.Send("{ENTER}"), Sub() active.Add(form.ActiveControl?.Name),
+            Sub() Branches.Focus(), Sub() SendKeys.Send("{ENTER}"), Sub() active.Add(form.ActiveControl?.Name),
             Sub() form.Close()})
         Using t As New Timer With {.Interval = 150}
-            AddHandler t.Tick, Sub() steps.Dequeue()()
+            AddHandler t.Tick, Sub() If steps.Count > 0 Then steps.Dequeue()()
             t.Start()
             form.ShowDialog()
         End Using
