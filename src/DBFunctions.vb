@@ -4,8 +4,8 @@ Imports MySql.Data.MySqlClient
 ''' The company database the menu program hands this DLL, and the query helper the form uses.
 ''' </summary>
 Public Module DBFunctions
-    Public dsnCompType As String = "MYSQL"
-    Public dsnCompStr As String = ""
+    Public dsnCompType As String
+    Public dsnCompStr As String
 
     ''' <summary>
     ''' Runs a query on MySQL/MariaDB and returns its rows behind a sequence column rowid
