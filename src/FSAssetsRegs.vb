@@ -108,13 +108,18 @@ Public Class FSAssetsRegs
         Dim listItem As Object
         sbranlist = ""
         ' Only the first character of each checked "brancode - brandesc" item is taken. The list
-        ' therefore holds one-character branch codes joined by commas, e.g. "1,3", and it goes
-        ' into the IN lists as written.
+        ' therefore holds one-character branch codes joined by commas, e.g. "1,3". The IN lists
+        ' name them as parameters instead (@bran0,@bran1,...), each holding one code.
+        Dim sbranparams As String = ""
+        Dim mBranParams As New List(Of MySqlParameter)
         For Each listItem In BranchList.CheckedItems
             If Len(Trim(sbranlist)) <> 0 Then
                 sbranlist = sbranlist & ","
+                sbranparams = sbranparams & ","
             End If
             sbranlist = sbranlist & Microsoft.VisualBasic.Left(UCase(listItem.ToString), 1)
+            sbranparams = sbranparams & "@bran" & mBranParams.Count
+            mBranParams.Add(New MySqlParameter("@bran" & mBranParams.Count, Microsoft.VisualBasic.Left(UCase(listItem.ToString), 1)))
         Next
         ' With nothing checked, the method stops before the dates are saved or any query runs.
         If Len(Trim(sbranlist)) <= 0 Then
@@ -171,7 +176,7 @@ Public Class FSAssetsRegs
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and b.acctgroup in('ASSETS') "
         mQuery += "and a.vochdate<'" & Format(mdatefm, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += "union all "
         ' From gltranlink, each row carries a debit side and a credit side. This branch takes the
@@ -183,7 +188,7 @@ Public Class FSAssetsRegs
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and c.acctgroup in('ASSETS') "
         mQuery += "and a.vochdate<'" & Format(mdatefm, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += "union all "
         mQuery += "select a.brancode,a.cracctcode,c.acctdesc,a.cramount*-1,0 "
@@ -193,7 +198,7 @@ Public Class FSAssetsRegs
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and c.acctgroup in('ASSETS') "
         mQuery += "and a.vochdate<'" & Format(mdatefm, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += "union all "
         mQuery += "select a.brancode,a.acctcode,b.acctdesc,0,a.amount*a.drcrsign "
@@ -204,7 +209,7 @@ Public Class FSAssetsRegs
         ' voucher date falls in only one of the two sums.
         mQuery += "and a.vochdate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += "union all "
         mQuery += "select a.brancode,a.dracctcode,c.acctdesc,0,a.dramount "
@@ -214,7 +219,7 @@ Public Class FSAssetsRegs
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and c.acctgroup in('ASSETS') "
         mQuery += "and a.vochdate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += "union all "
         mQuery += "select a.brancode,a.cracctcode,c.acctdesc,0,a.cramount*-1 "
@@ -224,7 +229,7 @@ Public Class FSAssetsRegs
         mQuery += "where (a.iscancel is null or a.iscancel<=0) and c.acctgroup in('ASSETS') "
         mQuery += "and a.vochdate between '" & Format(mdatefm, sDtQuery) & "' and '" & Format(mdateto, sDtQuery) & "' "
         If Len(Trim(sbranlist)) > 0 Then
-            mQuery += "and a.brancode in(" & sbranlist & ") "
+            mQuery += "and a.brancode in(" & sbranparams & ") "
         End If
         mQuery += ") dt "
         mQuery += "group by brancode,acctcode,acctdesc "
@@ -233,7 +238,7 @@ Public Class FSAssetsRegs
         mQuery += "having sum(openamnt)<>0 or sum(tranamnt)<>0 "
         mQuery += "order by brancode,acctcode,acctdesc  "
         dtTable = New System.Data.DataTable("RptTable")
-        dtTable = DBFunctions.getdataseq(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery)
+        dtTable = DBFunctions.getdataseq(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, mBranParams.ToArray)
         DataGridView1.DataSource = dtTable.DefaultView
         With DataGridView1
             .ReadOnly = True
@@ -406,9 +411,9 @@ Public Class FSAssetsRegs
         BranchList.ClearSelected()
         For i As Integer = 0 To BranchList.Items.Count - 1
             BranchList.SelectedItem = i
-            ' Val on the first character yields a number, so the default branch is found only when
-            ' branch codes are digits. Every other item is unchecked.
-            If Val(Microsoft.VisualBasic.Strings.Left(UCase(BranchList.Items(i).ToString), 1)) = sBranCode Then
+            ' The item whose first character is the user's branch code is checked. Every other item
+            ' is unchecked.
+            If Microsoft.VisualBasic.Strings.Left(UCase(BranchList.Items(i).ToString), 1) = sBranCode Then
                 BranchList.SetItemCheckState(i, CheckState.Checked)
             Else
                 BranchList.SetItemCheckState(i, CheckState.Unchecked)

@@ -1,13 +1,13 @@
 -- Tables the assets register reads, for an empty year tag (DLLModule.sYearTag = "").
--- Branch codes are single digits; amounts are positive, with drcrsign 1 for debit, -1 for credit.
+-- Branch codes are single characters, digits or letters; amounts are positive, with drcrsign 1 for debit, -1 for credit.
 
 create table branches (
-  brancode int not null primary key,
+  brancode char(1) not null primary key,
   brandesc varchar(50) not null
 );
 
 create table glaccts (
-  brancode int not null,
+  brancode char(1) not null,
   acctcode varchar(20) not null,
   acctdesc varchar(100) not null,
   acctgroup varchar(20) not null,
@@ -15,14 +15,14 @@ create table glaccts (
 );
 
 create table glmast (
-  brancode int not null,
+  brancode char(1) not null,
   vochtype varchar(10) not null,
   vochno int not null,
   primary key (brancode, vochtype, vochno)
 );
 
 create table gltran (
-  brancode int not null,
+  brancode char(1) not null,
   vochdate date not null,
   acctcode varchar(20) not null,
   amount decimal(18,4) not null,
@@ -31,7 +31,7 @@ create table gltran (
 );
 
 create table gltranlink (
-  brancode int not null,
+  brancode char(1) not null,
   vochtype varchar(10) not null,
   vochno int not null,
   vochdate date not null,

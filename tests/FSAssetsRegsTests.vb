@@ -17,8 +17,8 @@ Public Class FSAssetsRegsTests
     Public Sub CreateAccounts()
         Exec("delete from branches")
         Exec("delete from glaccts")
-        Exec("insert into branches values (@p0,@p1),(@p2,@p3)", 1, "Head Office", 2, "City Branch")
-        For Each acct In {"1 1001 Cash ASSETS", "1 1002 Bank ASSETS", "1 3001 Sales INCOME", "2 1001 Cash ASSETS"}
+        Exec("insert into branches values (@p0,@p1),(@p2,@p3),(@p4,@p5)", 1, "Head Office", 2, "City Branch", "A", "Depot")
+        For Each acct In {"1 1001 Cash ASSETS", "1 1002 Bank ASSETS", "1 3001 Sales INCOME", "2 1001 Cash ASSETS", "A 1001 Cash ASSETS"}
             Exec("insert into glaccts values (@p0,@p1,@p2,@p3)", acct.Split(" "c))
         Next
     End Sub
@@ -64,7 +64,7 @@ Public Class FSAssetsRegsTests
         Assert.That(Item("cmdPrnt").Visible, [Is].True)
         Assert.That(Picker("datefm").Value, [Is].EqualTo(FromDate))
         Assert.That(Picker("dateto").Value, [Is].EqualTo(ToDate))
-        Assert.That(Branches.Items.Cast(Of String), [Is].EqualTo({"1 - Head Office", "2 - City Branch"}))
+        Assert.That(Branches.Items.Cast(Of String), [Is].EqualTo({"1 - Head Office", "2 - City Branch", "A - Depot"}))
         Assert.That(Branches.CheckedItems.Cast(Of String), [Is].EqualTo({"1 - Head Office"}))
         Assert.That(Branches.Visible And Ctl("BranAll").Visible And Ctl("BranDefault").Visible, [Is].True)
     End Sub
@@ -85,16 +85,18 @@ Public Class FSAssetsRegsTests
     Public Sub SelectAll_ChecksEveryBranch()
         OpenForm()
         Ctl(Of Button)("BranAll").PerformClick()
-        Assert.That(Branches.CheckedItems.Count, [Is].EqualTo(2))
+        Assert.That(Branches.CheckedItems.Count, [Is].EqualTo(3))
     End Sub
 
     <Test>
     Public Sub SelectDefault_ChecksTheUsersBranchOnly()
-        DLLModule.sBranCode = "2"
-        OpenForm()
-        Ctl(Of Button)("BranAll").PerformClick()
-        Ctl(Of Button)("BranDefault").PerformClick()
-        Assert.That(Branches.CheckedItems.Cast(Of String), [Is].EqualTo({"2 - City Branch"}))
+        For Each branch In {"2 - City Branch", "A - Depot"}
+            DLLModule.sBranCode = branch.Substring(0, 1)
+            OpenForm()
+            Ctl(Of Button)("BranAll").PerformClick()
+            Ctl(Of Button)("BranDefault").PerformClick()
+            Assert.That(Branches.CheckedItems.Cast(Of String), [Is].EqualTo({branch}))
+        Next
     End Sub
 
     <Test>
@@ -239,11 +241,15 @@ Public Class FSAssetsRegsTests
         Tran(1, "2026-02-05", "1001", 5, 1)
         Tran(1, "2026-03-05", "1001", 10, 1)
         Tran(2, "2026-03-05", "1001", 20, 1)
+        Tran("A", "2026-03-05", "1001", 40, 1)
         OpenForm()
         Branches.SetItemChecked(0, False)
         Branches.SetItemChecked(1, True)
         Click("cmdShow")
         Assert.That(Grid(), [Is].EqualTo({"1 1001 Cash 0 0 20 0 20 0"}))
+        Branches.SetItemChecked(2, True)
+        Click("cmdShow")
+        Assert.That(Grid(), [Is].EqualTo({"1 1001 Cash 0 0 20 0 20 0", "2 1001 Cash 0 0 40 0 40 0"}))
     End Sub
 
     <Test>
@@ -346,7 +352,7 @@ Public Class FSAssetsRegsTests
         Return seen
     End Function
 
-    Private Sub Tran(bran As Integer, day As String, acct As String, amount As Decimal, sign As Integer, Optional cancel As Object = Nothing)
+    Private Sub Tran(bran As Object, day As String, acct As String, amount As Decimal, sign As Integer, Optional cancel As Object = Nothing)
         Exec("insert into gltran values (@p0,@p1,@p2,@p3,@p4,@p5)", bran, day, acct, amount, sign, cancel)
     End Sub
 
