@@ -368,6 +368,7 @@ Public Class FSAssetsRegs
             With fdg
                 .WebBrowser1.DocumentText = mHtmlStr
                 .ShowDialog()
+                .Dispose()
             End With
             Exit Sub
         End If
