@@ -110,7 +110,7 @@ Public Class FSAssetsRegsTests
     <Test>
     Public Sub ExportToExcel_WithAnEmptyGrid_SaysNoData()
         OpenForm()
-        Assert.That(Dialogs(Sub() Item("CompanyProfileToolStripMenuItem").PerformClick()), [Is].EqualTo({"No Data Exist to Export!"}))
+        Assert.That(Dialogs(Sub() Item("ExportToExcelToolStripMenuItem").PerformClick()), [Is].EqualTo({"No Data Exist to Export!"}))
     End Sub
 
     <Test>
