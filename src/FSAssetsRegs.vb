@@ -9,7 +9,7 @@ Imports System.Text
 ''' </summary>
 Public Class FSAssetsRegs
     Inherits System.Windows.Forms.Form
-    Dim misErrors As VariantType
+    Dim misErrors As Integer
     Dim mQuery, mErrMessage As String
     Dim AlowAdd, AlowEdt, AlowDel, AlowPrnt As Boolean
     Dim dtTable As DataTable
@@ -23,7 +23,7 @@ Public Class FSAssetsRegs
         Dim KeyCode As Keys = msg.WParam.ToInt32()
         Select Case (KeyCode)
             Case Keys.Return
-                Select Case Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Select Case Me.ActiveControl.GetType().Name.ToUpper()
                     Case "TextBox".ToUpper
                         System.Windows.Forms.SendKeys.Send("{tab}")
                         Return True
@@ -48,7 +48,7 @@ Public Class FSAssetsRegs
         ' The version shown in the title comes from the DLL named after this assembly in
         ' sComponentPath. If that file is missing, the title ends with "Rel. " and no number.
         If System.IO.File.Exists(DLLModule.sComponentPath & "\" & componentFilename) Then
-            Dim myFileVersionInfo As Object = FileVersionInfo.GetVersionInfo(DLLModule.sComponentPath & "\" & componentFilename)
+            Dim myFileVersionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(DLLModule.sComponentPath & "\" & componentFilename)
             mCompVersion = myFileVersionInfo.FileVersion.ToString()
         End If
         Me.Text = DLLModule.sMenudesc & " @ " & DLLModule.sCompName & " (" & DLLModule.sUserId & ") Rel. " & mCompVersion
@@ -138,7 +138,6 @@ Public Class FSAssetsRegs
         On Error GoTo 0
         Dim slimit As Integer
         If DLLModule.sReportLimitDays <> 0 Then
-            slimit = 0
             ' slimit counts datefm's day itself. With sReportLimitDays = 90 and datefm 100 days
             ' back, slimit is 101, so From is reset to 90 days ago and To to 30 days after that.
             ' The report does not run, and the user must press Show again. A limit of 0 turns the
@@ -237,7 +236,6 @@ Public Class FSAssetsRegs
         ' with a period of -100 still appears, with a closing of 0.
         mQuery += "having sum(openamnt)<>0 or sum(tranamnt)<>0 "
         mQuery += "order by brancode,acctcode,acctdesc  "
-        dtTable = New System.Data.DataTable("RptTable")
         dtTable = DBFunctions.getdataseq(DBFunctions.dsnCompType, DBFunctions.dsnCompStr, mQuery, mBranParams.ToArray)
         DataGridView1.DataSource = dtTable.DefaultView
         With DataGridView1
@@ -361,8 +359,7 @@ Public Class FSAssetsRegs
         ' returns after the empty-data check.
         If destout = 1 Or destout = 2 Then
             Me.Cursor = Cursors.Default
-            Dim mHtmlStr As String = ""
-            mHtmlStr = ConvertToHtmlFile()
+            Dim mHtmlStr As String = ConvertToHtmlFile()
             Me.Cursor = Cursors.Default
             Dim fdg As New ShowHTMLRpt
             With fdg
@@ -426,7 +423,6 @@ Public Class FSAssetsRegs
     ''' columns only, in grid column order. Right-aligned grid columns print right-aligned.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim mHTMLStr As String = ""
         Dim strconst As String
         Dim strconst1 As String
         Dim i, j, mcolcnt, mrowcnt, rowid As Integer
@@ -550,8 +546,7 @@ Public Class FSAssetsRegs
         sbHTML.Append("</p>")
         sbHTML.Append("</body>")
         sbHTML.Append("</html>")
-        mHTMLStr = sbHTML.ToString
-        Return mHTMLStr
+        Return sbHTML.ToString
     End Function
 
 End Class
