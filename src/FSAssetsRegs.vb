@@ -100,11 +100,7 @@ Public Class FSAssetsRegs
     End Sub
 
     Private Sub cmdShowReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdShow.Click
-        Dim msclAmt As Double = 0
-        Dim i, mrowIndex As Integer
-        Dim dsumamnt, topamt, preamt, posamt, closeamt As Double
-        Dim dtoclcstk, ditmclamt, dtopstkval, dpriceval As Double
-        Dim netMovement, investAmount, mindexno As Integer
+        Dim i As Integer
         Dim listItem As Object
         sbranlist = ""
         ' Only the first character of each checked "brancode - brandesc" item is taken. The list
@@ -423,10 +419,7 @@ Public Class FSAssetsRegs
     ''' columns only, in grid column order. Right-aligned grid columns print right-aligned.
     ''' </summary>
     Private Function ConvertToHtmlFile() As String
-        Dim strconst As String
-        Dim strconst1 As String
-        Dim i, j, mcolcnt, mrowcnt, rowid As Integer
-        Dim dgstr As String
+        Dim mcolcnt, mrowcnt As Integer
         Dim sbHTML As New StringBuilder
         sbHTML.Append("<html xmlns='http://www.w3.org/1999/xhtml'>")
         sbHTML.Append("<head>")
@@ -444,10 +437,6 @@ Public Class FSAssetsRegs
         sbHTML.Append("<center><h3>" & sMenudesc & "</center></h3>")
         sbHTML.Append("<center><h3>For the period : " & Format(datefm.Value, sDTDefaultFMT) & " - " & Format(dateto.Value, sDTDefaultFMT) & "</center></h3>")
         sbHTML.Append("<br />")
-        strconst = ""
-        strconst += "ROWID,TRANNO,ACCTCODE,ACCTDESC,OPDEBIT,OPCREDIT,TRDEBIT,TRCREDIT,CLDEBIT,CLCREDIT"
-        strconst1 = ""
-        strconst1 += "ROWID,TRANNO,OPDEBIT,OPCREDIT,TRDEBIT,TRCREDIT,CLDEBIT,CLCREDIT"
         sbHTML.Append("<p class='ex1'>")
         sbHTML.Append("<table width='100%' align='center' border='1px' cellpadding='5' cellspacing='0' ")
         sbHTML.Append("style='border: solid 1px blue; font-size: x-small;'>")
