@@ -105,7 +105,7 @@ Public Class FSAssetsRegs
         sbranlist = ""
         ' Only the first character of each checked "brancode - brandesc" item is taken. The list
         ' therefore holds one-character branch codes joined by commas, e.g. "1,3". The IN lists
-        ' name them as parameters instead (@bran0,@bran1,...), each holding one code.
+        ' take the same codes as parameters (@bran0,@bran1,...), one code each.
         Dim sbranparams As String = ""
         Dim mBranParams As New List(Of MySqlParameter)
         For Each listItem In BranchList.CheckedItems

@@ -54,7 +54,7 @@ Public Class FSAssetsRegsTests
         IO.Directory.Delete(DLLModule.sStartupPath, True)
     End Sub
 
-    ' --- one test a job ---
+    ' --- what the user does with the form ---
 
     <Test>
     Public Sub OpenForm_ShowsTitleDatesAndBranchesWithTheUsersChecked()
@@ -138,7 +138,7 @@ Public Class FSAssetsRegsTests
         Assert.That(active, [Is].EqualTo({"dateto", "BranchList"}))
     End Sub
 
-    ' --- the rules the jobs rest on ---
+    ' --- the rules those actions rest on ---
 
     <Test>
     Public Sub Open_PrintFlagAndASingleBranch()
